@@ -79,14 +79,14 @@ Public Class EncodedStrings
       Dim Arr() As String
       Dim ResultadoString As String = String.Empty
       Dim Int_Indice As Integer
-      Dim String_Numero As Double = 3.1415
+      Dim Double_Numero As Double = 3.1415
 
       Arr = Byte_Value.Split(New Char() {" "c})
 
       For Int_Indice = 0 To Arr.GetUpperBound(0) Step 3
         ' Math.Round(3.1415) is 3, and the year and month terms divide out. Mathematically the
         ' test is therefore third number / 3 = 33, that is, a third number of 99.
-        If (CInt(Arr(Int_Indice + 2)) / Math.Round(String_Numero) / Year(Now()) * Year(Now())) = (11 * Math.Round(String_Numero) * Month(Now()) / Month(Now())) Then
+        If (CInt(Arr(Int_Indice + 2)) / Math.Round(Double_Numero) / Year(Now()) * Year(Now())) = (11 * Math.Round(Double_Numero) * Month(Now()) / Month(Now())) Then
           ResultadoString &= ChrW((Math.Round(CDbl(Arr(Int_Indice)) + 255)) * GetParityFactor(Arr(Int_Indice + 1)))
         Else
           ' Chr maps 128 to 255 through the current ANSI code page. Larger products can throw.
