@@ -19,9 +19,9 @@ Public Class OleDocumentProperties
     End Get
   End Property
 
-  Public Sub Open(ByVal sfilename As String, ByVal OpenReadOnly As Boolean)
-    FileName_V = sfilename
-    Using Stream As FileStream = File.OpenRead(sfilename)
+  Public Sub Open(ByVal FileName As String, ByVal OpenReadOnly As Boolean)
+    FileName_V = FileName
+    Using Stream As FileStream = File.OpenRead(FileName)
       Document_V = New HPSFPropertiesOnlyDocument(New POIFSFileSystem(Stream))
     End Using
     ' Adds the property sets that the file lacks, so every field can be read and set.
